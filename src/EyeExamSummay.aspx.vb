@@ -4,7 +4,7 @@ Imports Cylaza.Mediware.CAS.Core
 Imports Cylaza.Mediware.CAS.Domain
 
 
-Partial Class EMR_EyeExamSummay
+Public Partial Class EMR_EyeExamSummay
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

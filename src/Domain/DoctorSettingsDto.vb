@@ -1,0 +1,5 @@
+Namespace Cylaza.Mediware.CAS.Domain
+    Public Class DoctorSettingsDto
+        Public Property DefaultDocLabel As String = ""
+    End Class
+End Namespace
