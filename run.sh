@@ -36,6 +36,7 @@ start() {
     env ${SITE_LANG:+LANG=$SITE_LANG} setsid fastcgi-mono-server4 /applications=/:"$PWD/site" /socket=tcp:127.0.0.1:"$FASTCGI_PORT" \
         > "$STATE/fastcgi.log" 2>&1 < /dev/null &
     echo $! > "$STATE/fastcgi.pid"
+    for _ in $(seq 50); do (: > "/dev/tcp/127.0.0.1/$FASTCGI_PORT") 2> /dev/null && break; sleep 0.2; done
     cat > "$STATE/nginx.conf" <<CONF
 pid $STATE/nginx.pid;
 error_log $STATE/nginx.log;
