@@ -6,7 +6,7 @@
 #   ./run.sh test    builds, starts all three on a fresh database, runs the tests and stops them
 # Settings: SITE_PORT (nginx, 8080), FASTCGI_PORT (9000), STATE (data folder, logs; ./run),
 # SITE_LANG (the page's culture; the tests serve it as de_DE.UTF-8, which writes dates as 12.03.2020).
-# The database's port and name are read from the connection string in src/web.config.
+# The database's port and name and the log file are read from src/web.config.
 set -euo pipefail
 cd "$(dirname "$0")"
 SITE_PORT=${SITE_PORT:-8080}
@@ -15,6 +15,7 @@ STATE=${STATE:-$PWD/run}
 CONNECTION=$(grep -o 'connectionString="[^"]*"' src/web.config | cut -d'"' -f2)
 DB_PORT=$(grep -o 'Port=[0-9]*' <<< "$CONNECTION" | cut -d= -f2)
 DB_NAME=$(grep -o 'Database=[^;]*' <<< "$CONNECTION" | cut -d= -f2)
+LOG_FILE=$(grep -o 'key="LogFile" value="~/[^"]*' src/web.config | cut -d/ -f2-)
 PG_BIN=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -n 1)
 
 as_postgres() { runuser -u postgres -- "$@"; }
@@ -74,6 +75,6 @@ case "${1:-}" in
         trap 'stop; rm -rf "$STATE"' EXIT
         start
         EYEEXAM_URL="http://127.0.0.1:$SITE_PORT/EMR/EyeExamSummay.aspx" EYEEXAM_DB="$CONNECTION" \
-            EYEEXAM_LOG="$PWD/site/App_Data/ErrorLog.txt" dotnet test tests -nologo ;;
+            EYEEXAM_LOG="$PWD/site/$LOG_FILE" dotnet test tests -nologo ;;
     *) echo "usage: $0 start|stop|test" >&2; exit 2 ;;
 esac
