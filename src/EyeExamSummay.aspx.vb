@@ -41,10 +41,7 @@ Public Partial Class EMR_EyeExamSummay
 
 
             Dim dt As New DataTable
-            Dim ObjDoctorBll As New DoctorBLL
-            Dim objDoctorDto As New DoctorDto
             Dim ObjPatBll As New PatientBLL
-            Dim EmpCriteria As New Criteria
 
             ' "PS" callers get the close button and the patient details panel.
             If Request("Callfrom") = "PS" Then
@@ -61,10 +58,7 @@ Public Partial Class EMR_EyeExamSummay
 
     End Sub
     Private Sub LoadPreviousVisits()
-        Dim ObjOpBll As New OpConsultBLL
         Dim objCDF As New ClassDbFunctions
-        Dim objvitals As New VitalsBLL
-        Dim patvitals As New OpConsultDto
         Dim Objoptic As New SpectacleBLL
         Dim DtVisitDates As New DataTable
         Dim strSplVisitDates As String = ""

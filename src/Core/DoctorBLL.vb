@@ -1,4 +1,0 @@
-Namespace Cylaza.Mediware.CAS.Core
-    Public Class DoctorBLL
-    End Class
-End Namespace
