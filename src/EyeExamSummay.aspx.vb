@@ -40,7 +40,7 @@ Public Partial Class EMR_EyeExamSummay
             LoadPreviousVisits()
 
 
-            Dim dt As New DataTable
+            Dim dt As DataTable
             Dim ObjPatBll As New PatientBLL
 
             ' "PS" callers get the close button and the patient details panel.
@@ -60,11 +60,11 @@ Public Partial Class EMR_EyeExamSummay
     Private Sub LoadPreviousVisits()
         Dim objCDF As New ClassDbFunctions
         Dim Objoptic As New SpectacleBLL
-        Dim DtVisitDates As New DataTable
+        Dim DtVisitDates As DataTable
         Dim strSplVisitDates As String = ""
         Dim Objhospbll As New HospitalBLL
-        Dim DtHospital As New DataTable
-        Dim SetDto As New DoctorSettingsDto
+        Dim DtHospital As DataTable
+        Dim SetDto As DoctorSettingsDto
         Dim SetBll As New SettingsBLL
         Try
             DtVisitDates = Objoptic.GetVisitDates(Request("pt_no"), Request("DoCode"), "")
