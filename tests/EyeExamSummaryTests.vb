@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' What a user of the eye examination summary sees, one test a job. "./run.sh test" serves the
+' What a user of the eye examination summary sees. "./run.sh test" serves the
 ' page under the de-DE culture, which writes 12.03.2020, so each dd/MM/yyyy below also checks
 ' that the page's dates keep "/" whatever the server's culture.
 Public Class EyeExamSummaryTests

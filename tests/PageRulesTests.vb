@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' The rules that the page's jobs rest on: which hospital parts it shows for the number of
+' The rules that the page follows: which hospital parts it shows for the number of
 ' hospitals and the kind of page, and the doctor-code filter.
 Public Class PageRulesTests
     Private Shared Function VisitsPage(ByVal hospitals As Integer, ByVal query As String) As String
